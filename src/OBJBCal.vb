@@ -171,8 +171,8 @@ Public Class OBJBCal
 		For j = 1 To 4
 			For i = 0 To 6
 				theSize = graf.MeasureString(CStr(day), f)
-				day = day + 1
 				TextRenderer.DrawText(graf, CStr(day), f, New Point(xi + wstep * i + (wstep - theSize.Width) / 2 - 2, yi + hheader + hstep * j + 1 - 1), Color.FromArgb(r, g, b), TextFormatFlags.NoPrefix)
+				day = day + 1
 			Next
 		Next
 		'Draw the header text
