@@ -141,15 +141,19 @@ Public Class OBJBCal
 		'Draw the header BG
 		m_kernel.FindColorInPalette(m_color_hf_bkc, exists, r, g, b, alpha, -1)
 		If exists = 1 Then
-			graf.FillRectangle(New SolidBrush(Color.FromArgb(255, r, g, b)), xi, yi, wi, hheader - 1)
-			' The same colour also fills a band of equal height along the bottom edge.
-			graf.FillRectangle(New SolidBrush(Color.FromArgb(255, r, g, b)), xi, yi + hi - hheader, wi, hheader)
+			Using br As New SolidBrush(Color.FromArgb(255, r, g, b))
+				graf.FillRectangle(br, xi, yi, wi, hheader - 1)
+				' The same colour also fills a band of equal height along the bottom edge.
+				graf.FillRectangle(br, xi, yi + hi - hheader, wi, hheader)
+			End Using
 		End If
 		'Draw the Cal BG
 		m_kernel.FindColorInPalette(m_color_c_bkc, exists, r, g, b, alpha, -1)
 		If exists = 1 Then
 			' Starts one pixel higher because the top band is drawn only hheader - 1 tall.
-			graf.FillRectangle(New SolidBrush(Color.FromArgb(255, r, g, b)), xi, yi + hheader - 1, wi, hi - 2 * hheader)
+			Using br As New SolidBrush(Color.FromArgb(255, r, g, b))
+				graf.FillRectangle(br, xi, yi + hheader - 1, wi, hi - 2 * hheader)
+			End Using
 		End If
 		'Draw the Cal Text
 		m_kernel.FindColorInPalette(m_color_c_tc, exists, r, g, b, alpha, -1)
@@ -165,6 +169,7 @@ Public Class OBJBCal
 		For i = 0 To 6
 			TextRenderer.DrawText(graf, daynames(i), f, New Point(xi + wstep * i - 2, yi + hheader + 1 - 2), Color.FromArgb(r, g, b), TextFormatFlags.NoPrefix)
 		Next
+		f.Dispose()
 		f = New Font("Verdana", fsize, FontStyle.Regular, GraphicsUnit.Pixel)
 		Dim day As Integer = 1
 		' The editor preview shows four fixed rows of sample numbers, not a real month.
@@ -177,11 +182,13 @@ Public Class OBJBCal
 		Next
 		'Draw the header text
 		Dim s As String
+		f.Dispose()
 		f = New Font("Verdana", fsize, FontStyle.Bold, GraphicsUnit.Pixel)
 		s = "XXXXXXX 20XX"
 		theSize = graf.MeasureString(s, f)
 		m_kernel.FindColorInPalette(m_color_hf_tc, exists, r, g, b, alpha, -1)
 		TextRenderer.DrawText(graf, s, f, New Point(xi + (wi - theSize.Width) / 2 + 1 - 2, yi + (hheader - CInt(theSize.Height)) / 2 - 1), Color.FromArgb(r, g, b), TextFormatFlags.NoPrefix)
+		f.Dispose()
 
 	End Sub
 
@@ -224,7 +231,7 @@ Public Class OBJBCal
 			Dim blogit As String = m_blogname
 			blogit = LMWebCreatorCommon.PathUtilities.ValidateNameForFTP(blogit, "")
 
-			s = s & blogit & ","
+			s = s & """" & blogit & ""","
 		End If
 		m_kernel.FindColorInPalette(m_color_hf_bkc, exists, r, g, b, alpha, -1)
 		' A colour missing from the palette is written as an empty string, so the script call

@@ -139,7 +139,7 @@ Public Class OBJBCalTests
     Public Sub ExportToDHTMLWritesTheScriptCall()
         m_cal.m_blogname = "my blog!"
         Dim lines() As String = Written(Sub(fio) m_cal.ExportToDHTML(fio, "Cal1", "a,b,c,d,e,f,g"))
-        Assert.Equal({"LMObjects[objindex++] = LMBlogCalendar(a,b,c,d,e,f,g,myblog,""#0AC805"",""#141414"",""#E6ECF5"",""#141414"");"}, lines)
+        Assert.Equal({"LMObjects[objindex++] = LMBlogCalendar(a,b,c,d,e,f,g,""myblog"",""#0AC805"",""#141414"",""#E6ECF5"",""#141414"");"}, lines)
     End Sub
 
     <Fact>
