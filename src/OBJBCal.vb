@@ -70,8 +70,6 @@ Public Class OBJBCal
 	''' Any read failure returns False, and fields read before the failure keep their new values.
 	''' </summary>
 	Public Overrides Function Load(ByVal fio As KernFileIO.KernFileIO) As Boolean
-		Dim version_file As String = ""
-
 		Try
 			fio.LoadStringW(m_blogname)
 			' Only the blog name turns the "NULL" marker back into an empty string.
