@@ -12,7 +12,6 @@ Module Program
         Dim pagefile As String = IO.Path.Combine(site, "calendar.page")
         Dim kernel As New CLMKernel
         kernel.WebPath = site
-        kernel.Language = "en-US"
         kernel.Palette("GlobalColor1") = Color.White
         kernel.Palette("GlobalColor2") = Color.FromArgb(40, 70, 130)
         kernel.Palette("Color5") = Color.FromArgb(230, 236, 245)
